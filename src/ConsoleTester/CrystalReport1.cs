@@ -42,7 +42,7 @@ namespace ConsoleTester
     }
 
     // Strongly-typed cached report class
-    public class CachedCrystalReport1 : System.ComponentModel.Component
+    public class CachedCrystalReport1 : System.ComponentModel.Component, ICachedReport
     {
         public CachedCrystalReport1()
         {
