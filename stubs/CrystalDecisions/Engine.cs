@@ -46,12 +46,10 @@ namespace CrystalDecisions.CrystalReports.Engine
                 for (string line; (line = reader.ReadLine()) != null; )
                 {
                     string[] item = line.Trim().Split(new[] { ' ' }, 2);
-                    if (item[0] == "Section" && item.Length == 2)
+                    if (item[0] == "Section")
                         sections.Add(new Section(item[1]));
-                    else if (item[0] == "ParameterField" && item.Length == 2)
+                    else if (item[0] == "ParameterField")
                         fields.Add(new ParameterFieldDefinition(item[1]));
-                    else if (item[0] != "")
-                        throw new FormatException("Report layout '" + name + "' has an unknown line: " + line);
                 }
             }
             dataDefinition = new DataDefinition(fields.ToArray());
