@@ -20,8 +20,7 @@ namespace CR_DefineFields
         {
             get
             {
-                string resourceName = "CrystalReport1.rpt";
-                return resourceName;
+                return "CrystalReport1.rpt";
             }
             set {}
         }
@@ -34,8 +33,7 @@ namespace CR_DefineFields
                 {
                     get
                     {
-                        Section section = this.ReportDefinition.Sections[0];
-                        return section;
+                        return this.ReportDefinition.Sections[0];
                     }
                 }
                 
@@ -45,8 +43,7 @@ namespace CR_DefineFields
                 {
                     get
                     {
-                        Section section = this.ReportDefinition.Sections[1];
-                        return section;
+                        return this.ReportDefinition.Sections[1];
                     }
                 }
                 
@@ -56,8 +53,7 @@ namespace CR_DefineFields
                 {
                     get
                     {
-                        Section section = this.ReportDefinition.Sections[2];
-                        return section;
+                        return this.ReportDefinition.Sections[2];
                     }
                 }
                 
@@ -67,8 +63,7 @@ namespace CR_DefineFields
                 {
                     get
                     {
-                        Section section = this.ReportDefinition.Sections[3];
-                        return section;
+                        return this.ReportDefinition.Sections[3];
                     }
                 }
                 
@@ -78,8 +73,7 @@ namespace CR_DefineFields
                 {
                     get
                     {
-                        Section section = this.ReportDefinition.Sections[4];
-                        return section;
+                        return this.ReportDefinition.Sections[4];
                     }
                 }
 
@@ -94,8 +88,7 @@ namespace CR_DefineFields
                 { 
                     get 
                     { 
-                        CrystalDecisions.Shared.IParameterField field = (CrystalDecisions.Shared.IParameterField) this.DataDefinition.ParameterFields[0]; 
-                        return field; 
+                        return this.DataDefinition.ParameterFields[0]; 
                     } 
                 }
                 
@@ -105,8 +98,7 @@ namespace CR_DefineFields
                 { 
                     get 
                     { 
-                        CrystalDecisions.Shared.IParameterField field = (CrystalDecisions.Shared.IParameterField) this.DataDefinition.ParameterFields[1]; 
-                        return field; 
+                        return this.DataDefinition.ParameterFields[1]; 
                     } 
                 }
                 
@@ -116,8 +108,7 @@ namespace CR_DefineFields
                 { 
                     get 
                     { 
-                        CrystalDecisions.Shared.IParameterField field = (CrystalDecisions.Shared.IParameterField) this.DataDefinition.ParameterFields[2]; 
-                        return field; 
+                        return this.DataDefinition.ParameterFields[2]; 
                     } 
                 }
                 
@@ -127,8 +118,7 @@ namespace CR_DefineFields
                 { 
                     get 
                     { 
-                        CrystalDecisions.Shared.IParameterField field = (CrystalDecisions.Shared.IParameterField) this.DataDefinition.ParameterFields[3]; 
-                        return field; 
+                        return this.DataDefinition.ParameterFields[3]; 
                     } 
                 }
                 
@@ -138,8 +128,7 @@ namespace CR_DefineFields
                 { 
                     get 
                     { 
-                        CrystalDecisions.Shared.IParameterField field = (CrystalDecisions.Shared.IParameterField) this.DataDefinition.ParameterFields[4]; 
-                        return field; 
+                        return this.DataDefinition.ParameterFields[4]; 
                     } 
                 }
                 
@@ -149,8 +138,7 @@ namespace CR_DefineFields
                 { 
                     get 
                     { 
-                        CrystalDecisions.Shared.IParameterField field = (CrystalDecisions.Shared.IParameterField) this.DataDefinition.ParameterFields[5]; 
-                        return field; 
+                        return this.DataDefinition.ParameterFields[5]; 
                     } 
                 }
     }
