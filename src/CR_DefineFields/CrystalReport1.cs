@@ -159,8 +159,7 @@ namespace CR_DefineFields
         {
             get
             {
-                bool isCacheable = true;
-                return isCacheable;
+                return true;
             }
             set {}
         }
@@ -174,8 +173,7 @@ namespace CR_DefineFields
         {
             get
             {
-                bool shareDBLogonInfo = false;
-                return shareDBLogonInfo;
+                return false;
             }
             set {}
         }
@@ -188,8 +186,7 @@ namespace CR_DefineFields
         {
             get
             {
-                TimeSpan cacheTimeOut = CachedReportConstants.DEFAULT_TIMEOUT;
-                return cacheTimeOut;
+                return CachedReportConstants.DEFAULT_TIMEOUT;
             }
             set {}
         }
@@ -200,11 +197,9 @@ namespace CR_DefineFields
         /// <returns>A ReportDocument. </returns>
         public virtual ReportDocument CreateReport()
         {
-            ReportDocument document;
             CrystalReport1 rptDoc = new CrystalReport1();
             rptDoc.Site = this.Site;
-            document = rptDoc;
-            return document;
+            return rptDoc;
         }
 
         /// <summary>
@@ -213,9 +208,7 @@ namespace CR_DefineFields
         /// <returns>A string that represents the customized cache key. </returns>
         public virtual string GetCustomizedCacheKey(RequestContext request)
         {
-            string key;
-            key = null;
-            return key;
+            return null;
         }
 
 
