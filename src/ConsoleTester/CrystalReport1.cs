@@ -76,8 +76,7 @@ namespace ConsoleTester
         public virtual string GetCustomizedCacheKey(RequestContext request)
         {
             // Returning null means no custom key is supplied, so caching uses its default key.
-            string key = null;
-            return key;
+            return null;
         }
     }
 }
